@@ -75,7 +75,7 @@ Public Class Fm_start
     Sub S_upSoft()
         Fm_main.Text = SoftName + Space(1) & "v" + SoftVersion
         Dim url As String = KFUN.F_softVesionUpName()(lot)
-        Dim update_url = "http://203.0.113.10:8011/softupdate/sfvsion.htm"
+        Dim update_url = My.Settings.UpdateUrl + "sfvsion.htm"
         Dim reg_s, reg_val As String
         reg_s = url + "\s{1}" + "v" + "\d{1,}\S{1}\d{2,}"
         reg_val = "\d{1,}\S{1}\d{2,}"
@@ -123,7 +123,7 @@ Public Class Fm_start
         Dim update_swap As String = ""
         Dim rstr As String = Fm_reg.T_regcodes.Text
         Dim softfilename As String = KFUN.F_softVesionUpName()(lot)
-        Dim update_url = "http://203.0.113.10:8011/softupdate/regblack.htm"
+        Dim update_url = My.Settings.UpdateUrl + "regblack.htm"
         Dim reg_key_name, reg_key_path As String
         reg_key_name = "software\microsoft\windows\CurrentVersion\" + softfilename + "\version"
         reg_key_path = "hkey_local_machine\software\microsoft\windows\CurrentVersion\" + softfilename + "\version"

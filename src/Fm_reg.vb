@@ -1,0 +1,2 @@
+Public Class Fm_reg
+End Class
