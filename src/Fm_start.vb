@@ -61,6 +61,7 @@ Public Class Fm_start
         Me.KhbBindingSource.EndEdit()
         Me.KsxBindingSource.EndEdit()
         Me.KgxBindingSource.EndEdit()
+        Me.KlnBindingSource.EndEdit()
         Me.KhebeiBindingSource.EndEdit()
         Me.TableAdapterManager.UpdateAll(Me.Kx5DataSet)
     End Sub

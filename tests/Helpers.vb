@@ -6,12 +6,12 @@ Imports System.Threading
 Module Helpers
     Public ReadOnly Names() As String = {"k155", "ksh", "kgd", "kjs", "kjx", "ksd", "kbj", "ktj", "khb", "ksx", "kgx", "kln", "khebei"}
 
-    'Points the program at a copy of the shipped kx5.mdb whose tables hold a row each: issue 1, numbers "01 02 03 04 05".
+    'Points the program at a copy of the shipped kx5.mdb whose tables hold issues 1 and 2, both "01 02 03 04 05".
     Function UseDbCopy() As String
         Dim path As String = IO.Path.GetTempFileName()
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "kx5.mdb"), path, True)
         For Each name In Names
-            Sql(path, "INSERT INTO " & name & " VALUES ('1', '01 02 03 04 05')")
+            Sql(path, "INSERT INTO " & name & " VALUES ('1', '01 02 03 04 05'), ('2', '01 02 03 04 05')")
         Next
         Global.kx5.My.Settings("kx5ConnectionString") = "Data Source=" & path
         Return path
@@ -24,15 +24,19 @@ Module Helpers
         End Using
     End Function
 
-    'Runs the program's own entry point, with Fm_start as main form, on a thread of its own. Under the
-    'test host, Application.StartupPath is the host's folder, so Fm_start's path2 is pointed at the folder
-    'given, as StartupPath + "\kx5.mdb" is when kx5.exe starts from there.
+    'Under the test host, Application.StartupPath is the host's folder: Fm_start's path2 is pointed at the
+    'folder given, as StartupPath + "\kx5.mdb" is when kx5.exe starts from there.
+    Function AtFolder(ByVal start As Fm_start, Optional ByVal folder As String = Nothing) As Fm_start
+        GetType(Fm_start).GetField("path2", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(start, If(folder, AppDomain.CurrentDomain.BaseDirectory) & "\kx5.mdb")
+        Return start
+    End Function
+
+    'Runs the program's own entry point, with Fm_start as main form, on a thread of its own.
     Function RunProgram(ByVal boxes As List(Of String), ByVal folder As String, Optional ByRef start As Fm_start = Nothing) As Thread
         Dim made As Fm_start = Nothing, ready As New ManualResetEventSlim
         Dim t As New Thread(Sub()
                                 Using New BoxCloser(boxes)
-                                    made = Global.kx5.My.MyProject.Forms.Fm_start
-                                    GetType(Fm_start).GetField("path2", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(made, folder & "\kx5.mdb")
+                                    made = AtFolder(Global.kx5.My.MyProject.Forms.Fm_start, folder)
                                     ready.Set()
                                     Global.kx5.My.MyApplication.Main(New String() {})
                                 End Using
