@@ -127,7 +127,7 @@ Public Class Fm_start
         Dim update_url = My.Settings.UpdateUrl + "regblack.htm"
         Dim reg_key_name, reg_key_path As String
         reg_key_name = "software\microsoft\windows\CurrentVersion\" + softfilename + "\version"
-        reg_key_path = "hkey_local_machine\software\microsoft\windows\CurrentVersion\" + softfilename + "\version"
+        reg_key_path = "HKEY_LOCAL_MACHINE\software\microsoft\windows\CurrentVersion\" + softfilename + "\version"
         Dim novison As String = ""
         Dim reg_l, reg_s As String
         reg_l = "\b\d{15,}l\d{2,}"
