@@ -500,16 +500,13 @@ Public Class KFUN
     End Function
     Public Function F_SortDx_Str(ByVal R() As String)
         If R.Length < 2 Then Return R
-        Dim I, J, T As Integer
+        Dim I, J As Integer, T As String
         Dim K As Boolean
         For I = 0 To R.Length - 1
             K = False
             For J = R.Length - 2 To 0 Step -1
                 If R(J + 1) < R(J) Then
-                    ' Swapped values pass through CInt, so every item must convert to an integer
-                    ' or this throws. The item moved down is stored back as CStr of that integer,
-                    ' with no leading zeros.
-                    T = CInt(R(J + 1)) : R(J + 1) = R(J) : R(J) = CStr(T)
+                    T = R(J + 1) : R(J + 1) = R(J) : R(J) = T
                     K = True
                 End If
             Next
@@ -637,9 +634,8 @@ Public Class KFUN
     End Function
     ''' <summary>
     ''' For each number of tstr, finds the distance to the nearest number of ystr and returns the
-    ''' largest of those. x is sized by the count in ystr but indexed by the count in tstr, so tstr
-    ''' must not hold more numbers than ystr. Example: tstr "01 05" against ystr "02 09" gives
-    ''' distances 1 and 3, so the result is 3.
+    ''' largest of those. Example: tstr "01 05" against ystr "02 09" gives distances 1 and 3, so the
+    ''' result is 3.
     ''' </summary>
     Public Function F_slant(ByVal tstr As String, ByVal ystr As String, ByVal kd As Integer)
         Dim i, j As Integer
@@ -650,7 +646,7 @@ Public Class KFUN
         ElseIf kd = 2 Then
             a = 1 : b = 1
         End If
-        For i = 1 To ystr.Length Step a
+        For i = 1 To tstr.Length Step a
             q1 += 1
         Next
         Dim x() As Integer = New Integer(q1 - 1) {}
@@ -971,7 +967,7 @@ Public Class KFUN
         str_n = ""
         For i = 1 To str.Length
             _str = Mid(str, i, 1)
-            If Asc(_str) > 48 And Asc(_str) < 58 Then str_n &= _str
+            If Asc(_str) >= 48 And Asc(_str) < 58 Then str_n &= _str
         Next
         Return str_n
     End Function
