@@ -7,22 +7,18 @@ Module Helpers
     Public ReadOnly Names() As String = {"k155", "ksh", "kgd", "kjs", "kjx", "ksd", "kbj", "ktj", "khb", "ksx", "kgx", "kln", "khebei"}
 
     'Points the program at a copy of the shipped kx5.mdb whose tables hold issues 1 and 2, both "01 02 03 04 05".
-    Function UseDbCopy() As String
+    Sub UseDbCopy()
         Dim path As String = IO.Path.GetTempFileName()
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "kx5.mdb"), path, True)
-        For Each name In Names
-            Sql(path, "INSERT INTO " & name & " VALUES ('1', '01 02 03 04 05'), ('2', '01 02 03 04 05')")
-        Next
-        Global.kx5.My.Settings("kx5ConnectionString") = "Data Source=" & path
-        Return path
-    End Function
-
-    Function Sql(ByVal path As String, ByVal text As String) As Object
-        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & path)
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & path), cmd As New Mono.Data.Sqlite.SqliteCommand("", cn)
             cn.Open()
-            Return New Mono.Data.Sqlite.SqliteCommand(text, cn).ExecuteScalar()
+            For Each name In Names
+                cmd.CommandText = "INSERT INTO " & name & " VALUES ('1', '01 02 03 04 05'), ('2', '01 02 03 04 05')"
+                cmd.ExecuteNonQuery()
+            Next
         End Using
-    End Function
+        Global.kx5.My.Settings("kx5ConnectionString") = "Data Source=" & path
+    End Sub
 
     'Under the test host, Application.StartupPath is the host's folder: Fm_start's path2 is pointed at the
     'folder given, as StartupPath + "\kx5.mdb" is when kx5.exe starts from there.
@@ -78,7 +74,7 @@ Module Helpers
                                             Do
                                                 Dim c = listener.GetContext()
                                                 Dim i As Integer = Array.IndexOf(pages, IO.Path.GetFileName(c.Request.Url.AbsolutePath))
-                                                If i < 0 Then c.Response.StatusCode = 404 Else Dim b = Text.Encoding.UTF8.GetBytes(pages(i + 1)) : c.Response.OutputStream.Write(b, 0, b.Length)
+                                                If i < 0 Then c.Response.StatusCode = 404 Else Dim b = Text.Encoding.UTF8.GetBytes(pages(i + 1)) : c.Response.ContentLength64 = b.Length : c.Response.OutputStream.Write(b, 0, b.Length)
                                                 c.Response.Close()
                                             Loop
                                         Catch ex As Exception
