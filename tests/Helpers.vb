@@ -43,6 +43,22 @@ Module Helpers
         Return t
     End Function
 
+    'Runs a test's steps on a thread of its own, whose message boxes can't meet the quit message that the
+    'end of a program run posts to the thread that first used Windows Forms.
+    Sub OnOwnThread(ByVal steps As Action)
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    steps()
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                            End Sub)
+        t.Start()
+        t.Join()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
     Function WaitForm(Of T As Form)(ByVal fits As Func(Of T, Boolean), ByVal seconds As Integer) As T
         Dim till As Date = Now.AddSeconds(seconds)
         Do While Now < till
