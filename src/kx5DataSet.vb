@@ -32,7 +32,7 @@ Namespace kx5DataSetTableAdapters
         Public Property ClearBeforeFill As Boolean
         Private Function Adapter() As Mono.Data.Sqlite.SqliteDataAdapter
             Dim da As New Mono.Data.Sqlite.SqliteDataAdapter("SELECT qihao, haoma FROM " & TableName, My.Settings.kx5ConnectionString)
-            Dim cb As New Mono.Data.Sqlite.SqliteCommandBuilder(da)
+            Dim builder As New Mono.Data.Sqlite.SqliteCommandBuilder(da) 'gives da its INSERT, UPDATE and DELETE, with parameters
             Return da
         End Function
         Public Function Fill(ByVal dataTable As DataTable) As Integer
