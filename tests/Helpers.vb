@@ -1,4 +1,3 @@
-Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 'What the tests share: a copy of kx5.mdb, the update server's pages on 127.0.0.1, and message boxes
