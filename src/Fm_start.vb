@@ -107,9 +107,10 @@ Public Class Fm_start
                     match_s.NextMatch()
                 End If
             End While
-            srhtml.Close()
-            webpageRes.Close()
         Catch ex As Exception
+        Finally
+            If srhtml IsNot Nothing Then srhtml.Close()
+            If webpageRes IsNot Nothing Then webpageRes.Close()
         End Try
         If version_new <> Nothing Then
             Dim newLow As Single = CSng(version_new) - CSng(SoftVersion)
@@ -172,9 +173,10 @@ Public Class Fm_start
                         match_s.NextMatch()
                     End If
                 End While
-                srhtml.Close()
-                webpageRes.Close()
             Catch ex As Exception
+            Finally
+                If srhtml IsNot Nothing Then srhtml.Close()
+                If webpageRes IsNot Nothing Then webpageRes.Close()
             End Try
 
             If flag > 0 Then
