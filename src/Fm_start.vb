@@ -4,13 +4,13 @@ Public Class Fm_start
     Public SoftName As String = KFUN.F_softFullName(lot)
     Public SoftVersion As String = "8.90"
     Dim itime As Integer = 0
-    Dim path2 As String = Application.StartupPath + "\kx5.mdb"
+    Dim mdbPath As String = Application.StartupPath + "\kx5.mdb"
     Private Sub start_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = KFUN.F_windText(lot)
         Me.SetStyle(ControlStyles.UserPaint, True) '双缓冲
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
         S_upSoft()
-        If My.Computer.FileSystem.FileExists(path2) = False Then
+        If My.Computer.FileSystem.FileExists(mdbPath) = False Then
             MsgBox("程序的相关文件已损坏或不存在!" & vbCrLf & "请重新安装程序后再试,或与作者联系!", MsgBoxStyle.Critical, "抱歉...")
             Application.Exit()
             Exit Sub

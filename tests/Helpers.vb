@@ -19,10 +19,10 @@ Module Helpers
         Global.kx5.My.Settings("kx5ConnectionString") = "Data Source=" & path
     End Sub
 
-    'Under the test host, Application.StartupPath is the host's folder: Fm_start's path2 is pointed at the
+    'Under the test host, Application.StartupPath is the host's folder: Fm_start's mdbPath is pointed at the
     'folder given, as StartupPath + "\kx5.mdb" is when kx5.exe starts from there.
     Function AtFolder(ByVal start As Fm_start, Optional ByVal folder As String = Nothing) As Fm_start
-        GetType(Fm_start).GetField("path2", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(start, If(folder, AppDomain.CurrentDomain.BaseDirectory) & "\kx5.mdb")
+        GetType(Fm_start).GetField("mdbPath", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(start, If(folder, AppDomain.CurrentDomain.BaseDirectory) & "\kx5.mdb")
         Return start
     End Function
 
