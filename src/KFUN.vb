@@ -364,7 +364,6 @@ Public Class KFUN
     ''' options. Entry 1 is the same in both.
     ''' </summary>
     Public Function F_upDataUrl(ByVal s As Integer)
-        Dim wey As Object = Nothing
         Dim st1(13) As String
         st1(1) = "http://zst.aicai.com/hd15x5/dxzs/?maxsize=100"
         st1(2) = "http://chart.icaile.com/sh11x5.php"
@@ -393,8 +392,7 @@ Public Class KFUN
         st2(11) = "http://chart.icaile.com/gx11x5.php?op=dcjb&num=zt"
         st2(12) = "http://chart.icaile.com/ln11x5.php?op=dcjb&num=zt"
         st2(13) = "http://chart.icaile.com/heb11x5.php?op=dcjb&num=zt"
-        If s = 0 Then wey = st1 Else wey = st2
-        Return wey
+        If s = 0 Then Return st1 Else Return st2
     End Function
     ''' <summary>
     ''' Applies the same rule as F_zh_int after Val on the text. Non-numeric text reads as 0 and
@@ -425,9 +423,8 @@ Public Class KFUN
     ''' Returns 1 for 1, 2 and any prime found by trial division, and 0 for 0 and composites.
     ''' Example: 9 gives 0 and 7 gives 1.
     ''' </summary>
-    Public Function F_zh_int(ByVal s As Integer)
-        Dim n, i, a As Integer
-        n = s
+    Public Function F_zh_int(ByVal n As Integer)
+        Dim i, a As Integer
         If n = 1 Or n = 2 Then
             Return 1
         ElseIf n = 0 Then
@@ -768,10 +765,8 @@ Public Class KFUN
         If s > 10 Then
             Return "..."
         End If
-        Dim str As String = ""
         Dim st() As String = New String() {"零", "一", "二", "三", "四", "五", "六", "七", "八", "九", "十"}
-        str = st(s)
-        Return str
+        Return st(s)
     End Function
     ''' <summary>
     ''' Knows only 零 to 九. 十 or any other text returns 0, the same as 零.
@@ -1092,7 +1087,6 @@ Public Class KFUN
     Public Function F_haoDuan(ByVal str As String, ByVal lot As String, ByVal kd As String) '号段
         Dim x As Integer = 0
         Dim x1 As Integer = 0
-        Dim Result As Object = Nothing
         Dim arr(4) As Integer
         If lot = 1 Then
             For i = 1 To str.Length Step 3
@@ -1128,8 +1122,7 @@ Public Class KFUN
         For i = 0 To arr.Length - 1
             If arr(i) = 0 Then x1 += 1
         Next
-        If kd = 0 Then Result = arr Else Result = x1
-        Return Result
+        If kd = 0 Then Return arr Else Return x1
     End Function
     ''' <summary>
     ''' Sums the distances from a centre value, 8 for lot = 1 and 6 otherwise, and bands the total
