@@ -462,7 +462,7 @@ Public Class KFUN
         End If
         Dim x1(a) As Integer
         For i = 1 To str.Length Step b
-            n = CInt(Val((Mid(str, i, k))))
+            n = CInt(Val(Mid(str, i, k)))
             x1(n) = 1
         Next
         For i = 0 To x1.Length - 1
@@ -543,7 +543,7 @@ Public Class KFUN
     ''' </summary>
     Public Function F_Kuadu(ByVal str As String, ByVal kd As Integer)
         Dim i, a, b, a1, b1 As Integer
-        a = 1 : b = 0 : a1 = 1 : b1 = -1 : b = 100
+        a = 1 : a1 = 1 : b1 = -1 : b = 100
         If kd = 1 Then
             a = 3 : a1 = 2
         ElseIf kd = 2 Then
